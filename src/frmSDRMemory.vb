@@ -85,9 +85,6 @@ Public Class frmSDRMemory
             'Set Variables
             Dim ErrMsg As String = ""       'Passed to functions - on error get message by checking ErrMsg (example:  If Function(ErrMsg) = False Then)
 
-            'Initialize Program Constants
-            InitASCII()
-
             'Initialize Program Info
             InitializeProgramInfo(3)
 

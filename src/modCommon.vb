@@ -710,14 +710,14 @@ Module modCommon
         Dim Now1, SystemNow As Double
 
         Now1 = Today.ToOADate
-        SystemNow = Timer
+        SystemNow = DateAndTime.Timer
 
         '-- If it is past midnight, but before the current Timer time catches
         '-- up to the system clock date, then reset the start date to the previous day.
 
         If Date.FromOADate(Now1) <> Today Then
             Now1 = Today.ToOADate
-            SystemNow = Timer
+            SystemNow = DateAndTime.Timer
         End If
         ' Timer is seconds since midnight and OA dates count days, hence the division by 86400.
         ' For example, Timer 3600 with dt 2.5 gives today + 3602.5/86400.
@@ -725,7 +725,7 @@ Module modCommon
 
         ' Busy-waits until the wake time. With EventsOK False, the window processes no messages
         ' until the delay ends.
-        Do While Date.FromOADate(Today.ToOADate + (Timer / 86400)) < Date.FromOADate(WakeAt)
+        Do While Date.FromOADate(Today.ToOADate + (DateAndTime.Timer / 86400)) < Date.FromOADate(WakeAt)
             If EventsOK Then Application.DoEvents()
         Loop
     End Sub
