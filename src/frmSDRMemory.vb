@@ -217,10 +217,7 @@ Public Class frmSDRMemory
 
             End While
 
-            'Set Form Title
             frmSplash.TopMost = True
-            ' This replaces the title set by ConnectToRadio.
-            Me.Text = "SDRMemory by FENVEVIK (v" & MyVersion & ")"
 
             'Set Bounds
             Me.Bounds = MainWindowBounds
@@ -860,11 +857,14 @@ Public Class frmSDRMemory
             tstxtRadio.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
             tstxtRadio.Alignment = ToolStripItemAlignment.Left
             tstxtRadio.Size = New Size(164, 22)
+            ' Mono sizes a tool strip text box to its text when the strip is laid out.
+            tstxtRadio.TextBox.MinimumSize = tstxtRadio.Size
             tstxtRadio.TextBoxTextAlign = HorizontalAlignment.Center
             tstxtRadio.ReadOnly = True
             tstxtRadio.Text = ""
             tstxtRadio.ToolTipText = "Radio connection status."
             tsCategories.Items.Add(tstxtRadio)
+            AddHandler tstxtRadio.Click, AddressOf SelectRadio_Click
 
             'Setup Separator
             tsCategories.Items.Add(New ToolStripSeparator)

@@ -391,10 +391,10 @@ Module modSDRMemory
 
     Friend Property SelectRadioWindowPosition() As Point
         Get
-            Return StringToPoint(SetupDataParameter("MainWindowPosition", "0,0"))
+            Return StringToPoint(SetupDataParameter("SelectRadioWindowPosition", "0,0"))
         End Get
         Set(ByVal value As Point)
-            SetupDataParameter("MainWindowPosition") = value.ToString
+            SetupDataParameter("SelectRadioWindowPosition") = value.ToString
         End Set
     End Property
 
@@ -545,9 +545,9 @@ Module modSDRMemory
 
             'Set Favorites data
             ds.Tables("Favorites").Clear()
-            ' Buttons 1 to 100 match the 100 slots of Favorites (0 to 99). Memory -1 marks an
+            ' Buttons 0 to 99 match the 100 slots of Favorites (0 to 99). Memory -1 marks an
             ' empty button, the same marker ValidateFavorites uses.
-            For i = 1 To 100
+            For i = 0 To 99
                 dr = ds.Tables("Favorites").NewRow
                 dr.Item("Button") = i
                 dr.Item("Memory") = -1
@@ -1111,7 +1111,7 @@ Module modSDRMemory
                 ' Any row count other than 100 rebuilds the table, so an older 20-row file loses
                 ' all its favourite assignments. The rebuilt table exists only in memory until the
                 ' dataset is saved.
-                For i As Integer = 1 To 100
+                For i As Integer = 0 To 99
                     dr = ds.Tables("Favorites").NewRow
                     dr.Item("Button") = i
                     dr.Item("Memory") = -1
