@@ -81,14 +81,18 @@ Friend Module TestSupport
 
     ''' <summary>Shows Form as a dialog, runs Action once it is up, then closes it if still open.</summary>
     Friend Sub ShowDialogAndDo(ByVal Form As Form, ByVal Action As Action)
+        Dim Failure As Exception = Nothing
         Later(300, Sub()
                        Try
                            Action()
+                       Catch ex As Exception
+                           Failure = ex
                        Finally
                            If Form.Visible Then Form.Close()
                        End Try
                    End Sub)
         Form.ShowDialog()
+        If Failure IsNot Nothing Then Throw New Exception("In " & Form.Name & ": " & Failure.Message, Failure)
     End Sub
 
     ''' <summary>Lets the message loop run for Milliseconds.</summary>
@@ -182,3 +186,12 @@ Public Class StandIn
     End Sub
 
 End Class
+
+''' <summary>The program's default form instances, the ones its own code shows.</summary>
+Friend Module ProgramForms
+    Friend ReadOnly Property Forms As SDRMemory.My.MyProject.MyForms
+        Get
+            Return SDRMemory.My.MyProject.Forms
+        End Get
+    End Property
+End Module
