@@ -714,6 +714,9 @@ Public Class frmSDRMemory
             'Setup Category ToolStrip
             Call SetupCategoryToolStrip()
 
+            'Show The Memories Just Loaded
+            DisplayMemories()
+
 
             '----- Get TX Profile List from PowerSDR Database -----
 
@@ -849,6 +852,8 @@ Public Class frmSDRMemory
         Try
 
             'Initialize ToolStrip
+            ' Mono goes on painting a removed tool strip text box, so the old one is disposed.
+            If tstxtRadio IsNot Nothing Then tstxtRadio.Dispose()
             tsCategories.Items.Clear()
 
             'Build rdTextBox
@@ -864,7 +869,8 @@ Public Class frmSDRMemory
             tstxtRadio.Text = ""
             tstxtRadio.ToolTipText = "Radio connection status."
             tsCategories.Items.Add(tstxtRadio)
-            AddHandler tstxtRadio.Click, AddressOf SelectRadio_Click
+            ' The text box's own Click: Mono raises no Click on the tool strip item that hosts it.
+            AddHandler tstxtRadio.TextBox.Click, AddressOf SelectRadio_Click
 
             'Setup Separator
             tsCategories.Items.Add(New ToolStripSeparator)

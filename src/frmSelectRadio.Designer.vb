@@ -43,12 +43,12 @@ Partial Class frmSelectRadio
         Me.lstRadios.ItemHeight = 16
         Me.lstRadios.Location = New System.Drawing.Point(15, 36)
         Me.lstRadios.Name = "lstRadios"
-        Me.lstRadios.Size = New System.Drawing.Size(290, 116)
+        Me.lstRadios.Size = New System.Drawing.Size(290, 96)
         Me.lstRadios.TabIndex = 1
         '
         'btnOkay
         '
-        Me.btnOkay.Location = New System.Drawing.Point(115, 164)
+        Me.btnOkay.Location = New System.Drawing.Point(115, 140)
         Me.btnOkay.Name = "btnOkay"
         Me.btnOkay.Size = New System.Drawing.Size(92, 25)
         Me.btnOkay.TabIndex = 2
@@ -58,7 +58,7 @@ Partial Class frmSelectRadio
         'btnCancel
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(213, 164)
+        Me.btnCancel.Location = New System.Drawing.Point(213, 140)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(92, 25)
         Me.btnCancel.TabIndex = 3
@@ -72,7 +72,7 @@ Partial Class frmSelectRadio
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Khaki
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(320, 201)
+        Me.ClientSize = New System.Drawing.Size(320, 177)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOkay)
