@@ -5,8 +5,8 @@ Public Class frmFrequencyScan
     Private propScanActive As Boolean = False
 
     ''' <summary>
-    ''' Taken from the saved low limit when the form instance is created; each tick wraps it back to
-    ''' the low limit once it passes the high limit.
+    ''' Taken from the saved low limit when the form instance is created; each tick sets it back to
+    ''' the low limit once it is outside the limits.
     ''' </summary>
     Private f As Double = FrequencyScanLowLimit ' loop variable for scanning
 
@@ -115,12 +115,10 @@ Public Class frmFrequencyScan
                 txtHighLimit.BackColor = Color.White
             End If
         End If
-        ' LimitsOK tests the saved settings, not the text boxes, so the scan also needs the text
-        ' checks below.
         ScanActive = ScanActive And LimitsOK
         If ScanActive AndAlso low AndAlso high Then
             ' calculate new frequency
-            If f > Double.Parse(txtHighLimit.Text) Then
+            If f > Double.Parse(txtHighLimit.Text) Or f < Double.Parse(txtLowLimit.Text) Then
                 f = Double.Parse(txtLowLimit.Text)
             End If
             ' do scan delay
@@ -153,8 +151,8 @@ Public Class frmFrequencyScan
     '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
     Private ReadOnly Property LimitsOK() As Boolean
         Get
-            Return (FrequencyScanLowLimit > 0 And FrequencyScanHighLimit > 0 And _
-                  CDbl(FrequencyScanStepSize) > 0 And FrequencyScanLowLimit < FrequencyScanHighLimit)
+            Return (Val(txtLowLimit.Text) > 0 And Val(txtHighLimit.Text) > 0 And _
+                  CDbl(FrequencyScanStepSize) > 0 And Val(txtLowLimit.Text) < Val(txtHighLimit.Text))
         End Get
     End Property
 
