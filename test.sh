@@ -19,4 +19,4 @@ sleep 1
 # The tests get a home of their own: the data folder, PowerSDR's files and the registry live there.
 home=$(mktemp -d)
 HOME=$home XDG_CONFIG_HOME=$home/.config MONO_IOMAP=all LD_PRELOAD="$top/build/nullmodem.so" \
-    mono "$runner" "$top/tests/bin/Debug/SDRMemory.Tests.dll" -noshadow
+    timeout 1200 mono "$runner" "$top/tests/bin/Debug/SDRMemory.Tests.dll" -noshadow

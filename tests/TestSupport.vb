@@ -105,15 +105,16 @@ Friend Module TestSupport
     End Sub
 
     ''' <summary>
-    ''' Answers the next message box with Result once it shows; Caption then holds its title.
+    ''' Answers the next message box with Result once it shows, or every one until the returned
+    ''' timer is disposed; Caption then holds their titles.
     ''' </summary>
-    Friend Sub AnswerMessageBox(ByVal Result As DialogResult, ByVal Caption As Text.StringBuilder)
+    Friend Function AnswerMessageBox(ByVal Result As DialogResult, ByVal Caption As Text.StringBuilder,
+                                     Optional ByVal Every As Boolean = False) As Timer
         Dim t As New Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
                                    If f.GetType.Name = "MessageBoxForm" Then
-                                       t.Stop()
-                                       t.Dispose()
+                                       If Not Every Then t.Stop()
                                        Caption.Append(f.Text)
                                        f.DialogResult = Result
                                        Exit For
@@ -121,7 +122,8 @@ Friend Module TestSupport
                                Next
                            End Sub
         t.Start()
-    End Sub
+        Return t
+    End Function
 
     ''' <summary>Calls a private member of the program, as its event handlers do.</summary>
     Friend Function CallPrivate(ByVal Target As Object, ByVal Name As String, ParamArray Args() As Object) As Object
