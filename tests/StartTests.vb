@@ -22,6 +22,8 @@ Public Class StartTests
             dsMemory.Tables("COMport").Rows(0)("PortName") = StandIn.PORT
             Assert.True(SaveMemoryData(MemoryDatabase, dsMemory))
             SetRegistryKeyValue(DonationKeyName, DonationKeyValue, CStr(False))
+            ' Mono writes registry changes to disk a little later: the program must read this one
+            Microsoft.Win32.Registry.CurrentUser.OpenSubKey(Replace(DonationKeyName, "HKEY_CURRENT_USER\", ""), True).Flush()
             Dim Saved As Date = IO.File.GetLastWriteTime(SetupDataFile)
 
             ' master.xml lists two radios: the one on the command line is connected without asking
