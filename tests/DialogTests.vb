@@ -3,9 +3,14 @@
 ''' import and transfer of memories.
 ''' </summary>
 Public Class DialogTests
+    Implements IDisposable
 
     Public Sub New()
         UseNewDataFolder()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DisposeWindows()
     End Sub
 
     <Fact>

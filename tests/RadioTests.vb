@@ -3,7 +3,7 @@
 ''' reading the radio's state, Test CAT, and the rules of the CAT functions.
 ''' </summary>
 Public Class RadioTests
-    Implements IClassFixture(Of StandIn)
+    Implements IClassFixture(Of StandIn), IDisposable
 
     Private ReadOnly Radio As StandIn
 
@@ -11,6 +11,10 @@ Public Class RadioTests
         Me.Radio = Radio
         UseNewDataFolder()
         Radio.OpenPort()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DisposeWindows()
     End Sub
 
     <Fact>
@@ -50,8 +54,8 @@ Public Class RadioTests
     Public Sub J5_SelectMemoryTunesModeFrequencyOffsetToneSquelchAndFilter()
         Dim Memory As New strucMemory With {.VFO = "A", .Mode = "FM", .RXfreq = 146.94, .Offset = -0.6,
             .CTCSS = "100.0", .Deviation = "2.5 kHz", .SQstatus = True, .SQlevel = 35, .Filter = 4, .TXprofile = "FM"}
-        PowerSDRdatabase = WriteDatabase()
         Dim ErrMsg As String = ""
+        Assert.True(GetRadioInfo(ErrMsg), ErrMsg)
         Assert.True(SelectMemory(Memory, ErrMsg), ErrMsg)
 
         Assert.Equal("ZZMD05", CATcommand("ZZMD;", True))
@@ -141,7 +145,7 @@ Public Class RadioTests
         Assert.False(SetMode("A", "WFM", "", Cmd, ErrMsg)) : Assert.Equal("Invalid mode -- WFM", ErrMsg)
         Assert.True(SetCTCSS("<none>", Cmd)) : Assert.Equal("ZZTA0;", Cmd)
         Assert.False(SetCTCSS("99.9", Cmd))
-        PowerSDRdatabase = WriteDatabase()
+        Assert.True(GetRadioInfo())
         Assert.True(SetTXprofile("AM", Cmd)) : Assert.Equal("ZZTP02;", Cmd)
         Assert.False(SetTXprofile("None such", Cmd))
     End Sub
@@ -196,16 +200,5 @@ Public Class RadioTests
         Assert.Equal("100.0", dr("CTCSS"))
         Assert.Equal(True, dr("Squelch_Status"))
     End Sub
-
-    ''' <summary>A PowerSDR database with the stand-in's TX profiles, in the data folder.</summary>
-    Private Function WriteDatabase() As String
-        Dim ds As New DataSet("PowerSDR")
-        ds.Tables.Add("TXProfile").Columns.Add("Name")
-        For Each p As String In {"Default", "Default DX", "AM", "Digi", "FM"}
-            ds.Tables("TXProfile").Rows.Add(p)
-        Next
-        ds.WriteXml(MyDataPath & "database.xml", XmlWriteMode.WriteSchema)
-        Return MyDataPath & "database.xml"
-    End Function
 
 End Class

@@ -95,6 +95,13 @@ Friend Module TestSupport
         If Failure IsNot Nothing Then Throw New Exception("In " & Form.Name & ": " & Failure.Message, Failure)
     End Sub
 
+    ''' <summary>Disposes every window a test left open, so that the next test starts without it.</summary>
+    Friend Sub DisposeWindows()
+        For Each Window As Form In Enumerable.ToList(Application.OpenForms.Cast(Of Form))
+            Window.Dispose()
+        Next
+    End Sub
+
     ''' <summary>Lets the message loop run for Milliseconds.</summary>
     Friend Sub Pump(ByVal Milliseconds As Integer)
         Dim Watch As Stopwatch = Stopwatch.StartNew()
@@ -116,6 +123,8 @@ Friend Module TestSupport
                                    If f.GetType.Name = "MessageBoxForm" Then
                                        If Not Every Then t.Stop()
                                        Caption.Append(f.Text)
+                                       ' a message box left with an owner fails in Mono's finalizer at the end of the run
+                                       f.Owner = Nothing
                                        f.DialogResult = Result
                                        Exit For
                                    End If

@@ -14,9 +14,7 @@ Public Class WindowTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each Name As String In {"frmFavorites", "frmMemoryScan", "frmFrequencyScan"}
-            If IsOpenForm(Name) Then Application.OpenForms(Name).Close()
-        Next
+        DisposeWindows()
     End Sub
 
     ''' <summary>The main window as the program makes it, its memory grid bound as at start.</summary>
