@@ -99,6 +99,7 @@ Public Class frmFavorites
                     Case Windows.Forms.DialogResult.OK
                         ' reconfigure favorites
                         FormatDisplay()
+                        SetupButtons()
 
                     Case Windows.Forms.DialogResult.Cancel
                         ' setup favorite dialog cancelled - do nothing

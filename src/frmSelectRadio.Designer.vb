@@ -72,7 +72,7 @@ Partial Class frmSelectRadio
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.Khaki
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(320, 177)
+        Me.ClientSize = New System.Drawing.Size(320, 198)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOkay)

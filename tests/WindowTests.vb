@@ -179,8 +179,6 @@ Public Class WindowTests
         Assert.Equal("20m", ds.Tables("Favorites").Select("Button = 99")(0)("Label"))
 
         CATcommand("ZZFA00007000000;")
-        Favorites.Activate()
-        Pump(500)
         Dim From As Integer = Radio.Log.Length
         CallPrivate(Favorites.Controls("0"), "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
         Assert.Equal("00014200000", LastTuned(From))
