@@ -136,7 +136,7 @@ Public Class dlgSetupFavorite
     Private Sub cboMemory_SelectedIndexChanged(sender As Object, e As EventArgs) _
                                                Handles cboMemory.SelectedIndexChanged
 
-        MemoryNumber = cboMemory.SelectedIndex
+        MemoryNumber = If(cboMemory.SelectedIndex > 0, MemNr(cboMemory.SelectedIndex), -1)
 
     End Sub
 

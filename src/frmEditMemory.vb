@@ -94,12 +94,12 @@ Public Class frmEditMemory
 
                     'delete references to memory in Favorites
                     rows = dsMemory.Tables("Favorites").Select("Memory=" & EditRec)
-                    ' Only the first Favorites row that refers to this memory is changed. The slot
+                    ' Every Favorites row that refers to this memory is changed. The slot
                     ' stays, with its memory set to -1 and its label blanked.
-                    If rows.Length > 0 Then
-                        rows(0)("Memory") = -1
-                        rows(0)("Label") = ""
-                    End If
+                    For Each row As DataRow In rows
+                        row("Memory") = -1
+                        row("Label") = ""
+                    Next
 
                     'save the data
                     dsMemory.AcceptChanges()
@@ -595,7 +595,8 @@ Public Class frmEditMemory
     Private Sub DisplayOffset(ByVal dF As Double)
         ' The sign is kept in the text, so the shift button round-trips. For example, 0.6 gives
         ' "600 kHz", -0.6 gives "-600 kHz" and 5 gives "5.0 MHz". Zero always shows "Simplex", so
-        ' flipping it changes nothing.
+        ' flipping it changes nothing. The offset shown is the one the shift button flips.
+        SelectedOffset = dF
         Select Case Math.Abs(dF)
             Case Is = 0 : cboOffset.Text = "Simplex"
             Case Is < 1 : cboOffset.Text = Format(1000 * dF, "0") & " kHz"

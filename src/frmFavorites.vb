@@ -178,8 +178,12 @@ Public Class frmFavorites
         ' make sure favorites and buttons per row setting is valid
         ValidateFavorites(ErrMsg)
 
-        ' clear controls so that formatting again starts from a clean slate
+        ' clear and dispose the old controls so that formatting again starts from a clean slate
+        Dim OldControls() As Control = Me.Controls.Cast(Of Control).ToArray
         Me.Controls.Clear()
+        For Each OldControl As Control In OldControls
+            OldControl.Dispose()
+        Next
 
         ' get number of rows
         intRows = CInt(modSDRMemory.NumberOfFavoritesButtons \ modSDRMemory.FavoritesButtonsPerRow)

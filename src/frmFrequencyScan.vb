@@ -14,6 +14,7 @@ Public Class frmFrequencyScan
     ' FORM EVENT PROCEDURES
     '++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++++
     Private Sub frmFrequencyScan_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        propScanActive = False ' ends a scan held on a signal
         FrequencyScanWindowPosition = Me.Location
         FrequencyScanReceiver = Rcvr
         FrequencyScanThreshold = tbThreshold.Value
@@ -121,8 +122,8 @@ Public Class frmFrequencyScan
             If f > Double.Parse(txtHighLimit.Text) Or f < Double.Parse(txtLowLimit.Text) Then
                 f = Double.Parse(txtLowLimit.Text)
             End If
-            ' do scan delay
-            While tbThreshold.Value < ScanFrequency(f)
+            ' do scan delay while the scan is on
+            While ScanActive AndAlso tbThreshold.Value < ScanFrequency(f)
                 ' do the time delay
                 TimeDelay(udScanDelay.Value, True)
             End While

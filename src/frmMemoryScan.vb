@@ -16,6 +16,9 @@ Public Class frmMemoryScan
         ' --- Called by the system when Memory Scan is closed
         ' ----------------------------------------------------
 
+        ' --- End a scan held on a signal
+        propScanActive = False
+
         ' --- Save window location
         MemoryScanWindowPosition = Me.Location
 
@@ -169,8 +172,9 @@ Public Class frmMemoryScan
 
     ''' <summary>
     ''' The timer is off for the whole tick, so no second tick can start while this one holds a
-    ''' channel. The hold loop retunes and re-reads the meter on every pass. It leaves on a reading
-    ''' at or below the threshold, or on -1 from any failure, since the slider never goes below 0.
+    ''' channel. The hold loop retunes and re-reads the meter on every pass. It leaves when the scan
+    ''' is stopped, on a reading at or below the threshold, or on -1 from any failure, since the
+    ''' slider never goes below 0.
     ''' </summary>
     Private Sub tmrScan_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrScan.Tick
 
@@ -200,8 +204,8 @@ Public Class frmMemoryScan
                 ' --- Increment the memory pointer
                 MemoryNr = (MemoryNr + 1) Mod drScan.Length
 
-                ' --- Stay on the memory while the signal is above the threshold
-                Do While tbThreshold.Value < ScanMemory(MemoryNr)
+                ' --- Stay on the memory while the signal is above the threshold and the scan is on
+                Do While ScanActive AndAlso tbThreshold.Value < ScanMemory(MemoryNr)
                     ' --- Sleep between scans
                     TimeDelay(MemoryScanDelay, True)
                 Loop

@@ -135,7 +135,9 @@ Friend Class frmTransferMemory
 
     End Sub
     Private Sub btnTransferType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTransfer.Click, btnImport.Click
+        Dim OldMode As String = TransferMode
         TransferMode = Mid(sender.name, 4)
+        If TransferMode <> OldMode Then lstSelect.Items.Clear()     ' the list of the other mode's source
     End Sub
     Private Sub txtDestination_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtDestination.KeyPress
 
@@ -160,8 +162,9 @@ Friend Class frmTransferMemory
     End Sub
     Private Sub txtDestination_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDestination.TextChanged
 
-        '--- Set the destination file name
+        '--- Set the destination file name; the data of another file is closed until this one opens
         strDestinationFile = txtDestination.Text
+        dsDestination = Nothing
 
         '--- Update the tooltip
         ToolTip1.SetToolTip(txtDestination, strDestinationFile)
@@ -310,10 +313,10 @@ Friend Class frmTransferMemory
                 Deviation = drSource(i).Item("Deviation")
                 Filter = drSource(i).Item("RXFilter")
 
-                '--- Select this memory
+                '--- Select this memory (Str writes the frequency with a point in every culture)
                 SelectString = "Category='" & Replace(Category, "'", "''") & "' AND " _
                              & "Description='" & Replace(Desc, "'", "''") & "' AND " _
-                             & "RX_Frequency=" & Freq
+                             & "RX_Frequency=" & Str(Freq)
                 drDest = dsDestination.Tables("Memory").Select(SelectString)
 
                 '--- If not found, then add it
@@ -522,10 +525,10 @@ Friend Class frmTransferMemory
                 Desc = drSource(i).Item("Description")
                 Freq = CDbl(drSource(i).Item("RX_Frequency"))
 
-                '--- Select this memory
+                '--- Select this memory (Str writes the frequency with a point in every culture)
                 SelectString = "Category='" & Replace(strCategory, "'", "''") & "' AND " _
                              & "Description='" & Replace(Desc, "'", "''") & "' AND " _
-                             & "RX_Frequency=" & Freq
+                             & "RX_Frequency=" & Str(Freq)
                 drDest = dsDestination.Tables("memory").Select(SelectString)
 
                 '--- If not found, then add it

@@ -54,7 +54,7 @@ Module modCommon
 
     Public Const SWP_NOMOVE As Short = 2
     Public Const SWP_NOSIZE As Short = 1
-    Public Const FLAGS As Boolean = SWP_NOMOVE Or SWP_NOSIZE
+    Public Const FLAGS As Short = SWP_NOMOVE Or SWP_NOSIZE
 
     ''' <summary>
     ''' Passed as hWndInsertAfter to SetWindowPos to put a window into or out of the topmost band.
@@ -372,37 +372,38 @@ Module modCommon
         ElseIf Temp = "0" Then
             Result = Date.FromOADate(0)
         Else
-            '-- Remove any embedded blanks
-            Temp = Replace(Temp, " ", "")
+            '-- Remove any embedded blanks, in capitals
+            Temp = UCase(Replace(Temp, " ", ""))
             '-- Replace the various combinations of year, day, hour, etc. with standard timespan substrings
             Temp = Replace(Temp, "YEARS", ",yyyy|")
-            ' Longer spellings must be replaced before shorter ones (YEARS, YEAR, YR, then Y).
-            ' Otherwise a single letter would match inside a longer word and leave stray letters
-            ' behind.
+            ' Longer spellings must be replaced before shorter ones (YEARS, YEAR, YR), and a single
+            ' letter only after every word that holds it (Y after DAY, D after SECOND). Otherwise a
+            ' single letter would match inside a longer word and leave stray letters behind. Single
+            ' letters match capitals only, so they leave the lower-case codes already put in alone.
             Temp = Replace(Temp, "YEAR", ",yyyy|")
             Temp = Replace(Temp, "YR", ",yyyy|")
-            Temp = Replace(Temp, "Y", ",yyyy|")
             Temp = Replace(Temp, "MONTHS", ",m|")
             Temp = Replace(Temp, "MONTH", ",m|")
             Temp = Replace(Temp, "MON", ",m|")
             Temp = Replace(Temp, "DAYS", ",d|")
             Temp = Replace(Temp, "DAY", ",d|")
-            Temp = Replace(Temp, "D", ",d|")
+            Temp = Replace(Temp, "Y", ",yyyy|", Compare:=CompareMethod.Binary)
             Temp = Replace(Temp, "HOURS", ",h|")
             Temp = Replace(Temp, "HOUR", ",h|")
             Temp = Replace(Temp, "HRS", ",h|")
             Temp = Replace(Temp, "HR", ",h|")
-            Temp = Replace(Temp, "H", ",h|")
+            Temp = Replace(Temp, "H", ",h|", Compare:=CompareMethod.Binary)
             Temp = Replace(Temp, "MINUTES", ",n|")
             Temp = Replace(Temp, "MINUTE", ",n|")
             Temp = Replace(Temp, "MINS", ",n|")
             Temp = Replace(Temp, "MIN", ",n|")
-            Temp = Replace(Temp, "M", ",n|")
+            Temp = Replace(Temp, "M", ",n|", Compare:=CompareMethod.Binary)
             Temp = Replace(Temp, "SECONDS", ",s|")
             Temp = Replace(Temp, "SECOND", ",s|")
+            Temp = Replace(Temp, "D", ",d|", Compare:=CompareMethod.Binary)
             Temp = Replace(Temp, "SECS", ",s|")
             Temp = Replace(Temp, "SEC", ",s|")
-            Temp = Replace(Temp, "S", ",s|")
+            Temp = Replace(Temp, "S", ",s|", Compare:=CompareMethod.Binary)
 
             '-- chop off any extraneous terminators
             Do While Right(Temp, 1) = "|"
@@ -577,15 +578,16 @@ Module modCommon
             Dim request As Net.WebRequest = Net.WebRequest.Create(WebURL)
 
             '-- As soon as we head a response from the web site, we know it is available.
-            Dim response As Net.WebResponse = request.GetResponse()
-            ' ContentLength is -1 when the server sends no length, so only an explicit zero counts
-            ' as unavailable. A -1 response returns True.
-            If response.ContentLength = 0 Then
-                ErrMsg = "Website returned zero bytes."
-                Return False
-            Else
-                Return True
-            End If
+            Using response As Net.WebResponse = request.GetResponse()
+                ' ContentLength is -1 when the server sends no length, so only an explicit zero
+                ' counts as unavailable. A -1 response returns True. The response is closed.
+                If response.ContentLength = 0 Then
+                    ErrMsg = "Website returned zero bytes."
+                    Return False
+                Else
+                    Return True
+                End If
+            End Using
         Catch ex As Exception
             '-- If we get an exception, then the web site is unavailable.
             ErrMsg = ex.Message
@@ -618,6 +620,7 @@ Module modCommon
                 End Try
             Else
                 ErrMsg = "Directory """ & CurDir & """ cannot be found."
+                Success = False
             End If
         End If
 

@@ -687,10 +687,10 @@ Module modSDRMemory
             ReDim FilterNames(11)
 
             ' ModeNr gives 255 for a mode not in ModeList, which yields twelve blank names.
-            ' Otherwise the number sent is the mode's position in ModeList.
+            ' Otherwise the number sent is the mode's Code, found by its position in ModeList.
             If ModeNr(Mode) < 255 Then
                 'Get the filter names for the specified mode
-                Dim strResponse As String = CATcommand("ZZMN" & Format(ModeNr(Mode), "00") & ";", True)
+                Dim strResponse As String = CATcommand("ZZMN" & Format(ModeList(ModeNr(Mode)).Code, "00") & ";", True)
                 ' The first six characters are "ZZMN" and the two-digit mode number. What remains
                 ' must be exactly 12 fields of 15 characters (180), and the first 5 characters of
                 ' each field are the filter name. Filter 3 therefore starts at character 46.
@@ -963,7 +963,7 @@ Module modSDRMemory
                 If SerialNr = "<timeout>" Then Throw New ApplicationException( _
                     "Error getting radio serial number:  PowerSDR did not respond!")
                 If Not SerialNr Like "ZZSN*" Then Throw New ApplicationException( _
-                    "Error getting radio serial number:  " & RadioSerialNumber)
+                    "Error getting radio serial number:  " & SerialNr)
                 SerialNr = Replace(SerialNr, "ZZSN", "")
             End If
 
@@ -989,7 +989,7 @@ Module modSDRMemory
                              & "database_" & RadioType & "_" & RadioSerialNumber & ".xml")
 
             'Get the installed options (HasATU, HasRX2 and HasVU)
-            If VersionValue(PowerSDRversion) >= VersionValue("v2.1.5") Then
+            If VersionValue(PowerSDRversion) >= VersionValue("v2.1.6") Then
                 'v2.1.6 or later
                 If Not GetInstalledOptions(HasATU, HasRX2, HasVU, ErrMsg) Then Throw New ApplicationException(ErrMsg)
             Else

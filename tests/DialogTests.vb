@@ -189,8 +189,14 @@ Public Class DialogTests
                                           Pump(500)
                                           Transfer.btnTransferMemories.PerformClick()
                                       Next
+                                      ' another path typed without Enter is not written with this file's data
+                                      Transfer.txtDestination.Text = MyDataPath & "other.xml"
+                                      Transfer.lstSelect.SetSelected(1, True)
+                                      Pump(500)
+                                      Transfer.btnTransferMemories.PerformClick()
                                   End Sub)
         Assert.Equal({"HF", "Repeaters"}, Groups)
+        Assert.False(IO.File.Exists(MyDataPath & "other.xml"))
 
         Dim ds As dsSDRMemory = Nothing
         Assert.True(LoadMemoryData(MemoryDatabase, ds))
@@ -219,6 +225,26 @@ Public Class DialogTests
 
         Dim Transfer As frmTransferMemory = Forms.frmTransferMemory
         Dim Categories As New List(Of String)
+        Dim Errors As New Text.StringBuilder
+        ' in a culture that writes a decimal comma
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Using Guard As Timer = AnswerMessageBox(DialogResult.OK, Errors, Every:=True)
+            TransferCategories(Transfer, SourceFile, Categories)
+        End Using
+        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        Assert.Equal("", Errors.ToString)
+        Assert.Equal({"HF", "VHF"}, Categories)
+        Dim ds As dsSDRMemory = Nothing
+        Assert.True(LoadMemoryData(MemoryDatabase, ds))
+        Dim HF() As DataRow = ds.Tables("Memory").Select("Category = 'HF'", "RX_Frequency ASC")
+        Assert.Equal({"40m", "20m"}, Array.ConvertAll(HF, Function(r) CStr(r("Description"))))
+        Assert.Equal(0, ds.Tables("Memory").Select("Category = 'VHF'").Length)
+        Assert.Equal(3, ds.Tables("Memory").Rows.Count)
+        Assert.Equal(2, HF(0)("Index"))
+    End Sub
+
+    Private Sub TransferCategories(ByVal Transfer As frmTransferMemory, ByVal SourceFile As String, ByVal Categories As List(Of String))
         ShowDialogAndDo(Transfer, Sub()
                                       Transfer.btnTransfer.PerformClick()
                                       Transfer.txtSource.Text = SourceFile
@@ -232,14 +258,6 @@ Public Class DialogTests
                                       Pump(500)
                                       Transfer.btnTransferMemories.PerformClick()
                                   End Sub)
-        Assert.Equal({"HF", "VHF"}, Categories)
-        Dim ds As dsSDRMemory = Nothing
-        Assert.True(LoadMemoryData(MemoryDatabase, ds))
-        Dim HF() As DataRow = ds.Tables("Memory").Select("Category = 'HF'", "RX_Frequency ASC")
-        Assert.Equal({"40m", "20m"}, Array.ConvertAll(HF, Function(r) CStr(r("Description"))))
-        Assert.Equal(0, ds.Tables("Memory").Select("Category = 'VHF'").Length)
-        Assert.Equal(3, ds.Tables("Memory").Rows.Count)
-        Assert.Equal(2, HF(0)("Index"))
     End Sub
 
     <Fact>

@@ -37,6 +37,19 @@ Public Class RadioTests
     End Sub
 
     <Fact>
+    Public Sub GetRadioInfo_Version215IsNotAskedForOptions()
+        Using Older As New StandIn("2.1.5.0")
+            Older.OpenPort()
+            Environment.CurrentDirectory = Radio.Folder
+            Dim ErrMsg As String = ""
+            Assert.True(GetRadioInfo(ErrMsg), ErrMsg)
+            Assert.Equal("v2.1.5", PowerSDRversion)
+            Assert.False(HasRX2)
+            Assert.DoesNotContain("<- ZZIO;", Older.Log)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GetRadioInfo_SerialMismatchAsksAndNoRefuses()
         RadioSerialNumber = "9999-9999"
         Dim Caption As New Text.StringBuilder, ErrMsg As String = ""

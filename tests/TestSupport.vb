@@ -155,11 +155,17 @@ Public Class StandIn
     Private ReadOnly LogText As New Text.StringBuilder
 
     Public Sub New()
+        Me.New("2.1.6.0")
+    End Sub
+
+    ''' <summary>A stand-in for PowerSDR of this version.</summary>
+    Friend Sub New(ByVal Version As String)
         Dim Info As New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & Folder & PORT & " EXEC:""" &
             RepoRoot & "/build/PowerSDR " & RepoRoot & "/stubs/PowerSDR/bin/Debug/PowerSDR.exe""") With {
             .UseShellExecute = False, .RedirectStandardError = True}
         Info.EnvironmentVariables("PSDR_RADIOS") = "F5K:1234-5678,F3K:2345-6789,DEMO:"
         Info.EnvironmentVariables("PSDR_SIGNALS") = "14.2:150,146.52:200"
+        Info.EnvironmentVariables("PSDR_VERSION") = Version
         Info.EnvironmentVariables.Remove("LD_PRELOAD")
         Link = Process.Start(Info)
         AddHandler Link.ErrorDataReceived, Sub(s, e)

@@ -120,7 +120,8 @@ Public Class WindowTests
 
     <Fact>
     Public Sub J8_EditChangesAMemoryAndDeleteFreesItsFavorite()
-        Dim Index As Integer = AddMemory("HF", "old", 14.2)
+        Dim Index As Integer = AddMemory("Repeaters", "old", 146.94, "FM", -0.6)
+        dsMemory.Tables("Memory").Rows(0)("Squelch_Level") = 40     ' an FM squelch level
         Dim Favorite As DataRow = dsMemory.Tables("Favorites").Select("Button = 0")(0)
         Favorite("Memory") = Index
         Favorite("Label") = "20m"
@@ -130,10 +131,13 @@ Public Class WindowTests
         ShowDialogAndDo(Edit, Sub()
                                   Shown = Edit.txtDescription.Text
                                   Edit.txtDescription.Text = "new"
+                                  Edit.btnShift.PerformClick()
                                   Edit.btnSave.PerformClick()
                               End Sub)
         Assert.Equal("old", Shown)
         Assert.Equal("new", dsMemory.Tables("Memory").Rows(0)("Description"))
+        ' the shift button flips the stored offset
+        Assert.Equal(0.6, dsMemory.Tables("Memory").Rows(0)("Offset"))
 
         Dim Caption As New Text.StringBuilder
         Forms.frmEditMemory.EditRec = Index
@@ -164,15 +168,18 @@ Public Class WindowTests
         Dim Favorites As frmFavorites = Forms.frmFavorites
         Favorites.Show()
         Pump(500)
+        Dim Chosen As Integer = -2
         For Each Button As Integer In {0, 99}
             Later(700, Sub()
                            Forms.dlgSetupFavorite.cboMemory.SelectedIndex = 1
+                           Chosen = Forms.dlgSetupFavorite.MemoryNumber
                            Forms.dlgSetupFavorite.txtLabel.Text = "20m"
                            Forms.dlgSetupFavorite.btnOkay.PerformClick()
                        End Sub)
             CallPrivate(Favorites.Controls(CStr(Button)), "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0))
             Assert.Equal("20m", Favorites.Controls(CStr(Button)).Text)
         Next
+        Assert.Equal(Index, Chosen)
         Dim ds As dsSDRMemory = Nothing
         Assert.True(LoadMemoryData(MemoryDatabase, ds))
         Assert.Equal(Index, ds.Tables("Favorites").Select("Button = 0")(0)("Memory"))
@@ -205,15 +212,19 @@ Public Class WindowTests
         Assert.DoesNotContain("<- ZZFA00014200000;", HF)
         Assert.DoesNotContain("<- ZZFA00146520000;", HF)
 
+        ' Stop while a signal holds the scan: the radio is no longer polled
         Scan.cboScanCategory.SelectedItem = "--- All Categories ---"
-        Dim Held As String = ""
+        Dim Held As String = "", Stopped As Integer
         Later(2500, Sub()
                         Held = LastTuned(From)
-                        Scan.tbThreshold.Value = Scan.tbThreshold.Maximum
+                        Scan.btnStartStop.PerformClick()
+                        Pump(300)
+                        Stopped = Radio.Log.Length
                     End Sub)
-        Pump(3500)
+        Later(3500, Sub() Scan.tbThreshold.Value = Scan.tbThreshold.Maximum)
+        Pump(4000)
         Assert.Equal("00146520000", Held)
-        Scan.btnStartStop.PerformClick()
+        Assert.DoesNotContain("<- ZZSM0;", Radio.Log.Substring(Stopped))
     End Sub
 
     <Fact>
@@ -238,16 +249,20 @@ Public Class WindowTests
         Assert.Equal(Color.White, Scan.txtLowLimit.BackColor)
         Assert.True(Scan.btnStartStop.Enabled)
         Dim From As Integer = Radio.Log.Length
-        Dim Held As String = ""
+        Dim Held As String = "", Stopped As Integer
         Later(3000, Sub()
                         Held = LastTuned(From)
-                        Scan.tbThreshold.Value = Scan.tbThreshold.Maximum
+                        Scan.btnStartStop.PerformClick()
+                        Pump(300)
+                        Stopped = Radio.Log.Length
                     End Sub)
+        Later(4000, Sub() Scan.tbThreshold.Value = Scan.tbThreshold.Maximum)
         Scan.btnStartStop.PerformClick()
-        Pump(4000)
+        Pump(4500)
         Assert.InRange(CLng(Held), 14197000L, 14203000L)
         Assert.Contains("<- ZZFA00014190000;", Radio.Log.Substring(From))
-        Scan.btnStartStop.PerformClick()
+        ' Stop ends the hold on the signal
+        Assert.DoesNotContain("<- ZZSM0;", Radio.Log.Substring(Stopped))
     End Sub
 
     <Fact>
