@@ -229,10 +229,13 @@ Public Class DialogTests
         ' in a culture that writes a decimal comma
         Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Using Guard As Timer = AnswerMessageBox(DialogResult.OK, Errors, Every:=True)
-            TransferCategories(Transfer, SourceFile, Categories)
-        End Using
-        Threading.Thread.CurrentThread.CurrentCulture = Culture
+        Try
+            Using Guard As Timer = AnswerMessageBox(DialogResult.OK, Errors, Every:=True)
+                TransferCategories(Transfer, SourceFile, Categories)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
         Assert.Equal("", Errors.ToString)
         Assert.Equal({"HF", "VHF"}, Categories)
         Dim ds As dsSDRMemory = Nothing
