@@ -19,14 +19,14 @@ Public Class dlgSetupFavorite
             Dim drFavSelect() As DataRow = _
                 dsMemory.Tables("Memory").Select("", _
                                                  "Category, RX_Frequency ASC")
-            Dim NrOfVfo As Integer = drFavSelect.Length
-            If (NrOfVfo = 0) Then
+            Dim NrOfMemories As Integer = drFavSelect.Length
+            If (NrOfMemories = 0) Then
                 Throw New ApplicationException("No memories stored.")
             End If
-            ReDim MemNr(NrOfVfo)
-            Dim Cat(NrOfVfo - 1) As String
-            Dim Freq(NrOfVfo - 1) As Double
-            Dim Descr(NrOfVfo - 1) As String
+            ReDim MemNr(NrOfMemories)
+            Dim Cat(NrOfMemories - 1) As String
+            Dim Freq(NrOfMemories - 1) As Double
+            Dim Descr(NrOfMemories - 1) As String
             Dim MaxLength As Integer = 0
             Dim i As Integer
             Dim FreqStr As String
@@ -34,7 +34,7 @@ Public Class dlgSetupFavorite
             MemNr(0) = -1
             cboMemory.Items.Clear()
             cboMemory.Items.Add("<none>")
-            For i = 0 To NrOfVfo - 1
+            For i = 0 To NrOfMemories - 1
                 MemNr(i + 1) = CInt(drFavSelect(i)("Index"))
                 Cat(i) = CStr(drFavSelect(i)("Category"))
                 MaxLength = Math.Max(MaxLength, Cat(i).Length)
@@ -43,7 +43,7 @@ Public Class dlgSetupFavorite
             Next
             ' Categories are padded to the longest one so the columns line up in the fixed-width
             ' Courier New font.
-            For i = 0 To NrOfVfo - 1
+            For i = 0 To NrOfMemories - 1
                 Cat(i) = Strings.Left(Cat(i) _
                                       & Space(MaxLength), _
                                       MaxLength)

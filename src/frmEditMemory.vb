@@ -8,7 +8,7 @@ Public Class frmEditMemory
     Private Sub frmEditMemory_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' This runs on every close, including Cancel and Delete, so the window position is always
         ' written to the setup file.
-        EditMemryWindowPosition = Me.Location
+        EditMemoryWindowPosition = Me.Location
         Dim ErrMsg As String = ""
         If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then
             MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, MsgBoxStyle.Critical, "SETUP FILE ERROR!")
@@ -67,7 +67,7 @@ Public Class frmEditMemory
 
             ' The position is applied after the fields are filled. StartPosition is Manual, so
             ' this Location is used.
-            Me.Location = EditMemryWindowPosition
+            Me.Location = EditMemoryWindowPosition
 
         Catch ex As Exception
         End Try
@@ -142,7 +142,7 @@ Public Class frmEditMemory
         End If
     End Sub
 
-    Private Sub btnShift_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShift.Click
+    Private Sub btnShift_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShift.Click
         ' Only the sign flips. The size of the offset is kept.
         SelectedOffset = -1 * SelectedOffset
         DisplayOffset(SelectedOffset)
@@ -348,7 +348,7 @@ Public Class frmEditMemory
             Dim MD As Byte
             Dim Loc As Integer
             Dim FRQ As Double
-            Dim MHV, FTR, SFR, SQL, PRF As String
+            Dim strMode, strFilter, strFreq, strSquelch, strProfile As String
 
             'display category from memory screen (or blank if "all categories")
             If ActiveCategory Like "--*All*Categories*--" Then
@@ -361,20 +361,20 @@ Public Class frmEditMemory
             txtDescription.Text = ""
 
             'get receive frequency (in mhz)
-            SFR = CATcommand("ZZFA;", True, 500)
-            SFR = Replace(SFR, "ZZFA", "")
+            strFreq = CATcommand("ZZFA;", True, 500)
+            strFreq = Replace(strFreq, "ZZFA", "")
             ' The radio reports Hz and the form holds MHz. For example, "ZZFA00014200000" becomes
             ' 14.200000. A non-numeric reply throws and the function returns False.
-            FRQ = Double.Parse(SFR) / 1000000
+            FRQ = Double.Parse(strFreq) / 1000000
             txtRXfreq.Text = Format(FRQ, "0.000000")    'display in mhz
 
             'set VFO to "A"
             cboVFO.SelectedItem = "A"
 
             'get mode and adjust mode & filter names accordingly
-            MHV = CATcommand("ZZMD;", True, 500)
-            MHV = Replace(MHV, "ZZMD", "")
-            MD = Val(MHV)
+            strMode = CATcommand("ZZMD;", True, 500)
+            strMode = Replace(strMode, "ZZMD", "")
+            MD = Val(strMode)
             SelectedMode = "" 'set to unknown
             ' The CAT mode number is taken as the ModeList position. An unknown number leaves the
             ' mode as "", and then no mode button is lit.
@@ -388,26 +388,26 @@ Public Class frmEditMemory
             DisplayFilterNames(SelectedMode)
 
             'get and display the filter selected
-            FTR = CATcommand("ZZFI;", True, 500)
-            FTR = Replace(FTR, "ZZFI", "")
-            SelectedFilter = Val(FTR)
+            strFilter = CATcommand("ZZFI;", True, 500)
+            strFilter = Replace(strFilter, "ZZFI", "")
+            SelectedFilter = Val(strFilter)
             DisplayFilter(SelectedFilter)
 
             'hard coded scan lockout unchecked
             chkScanLockout.Checked = False
 
             'get TX profile selected
-            PRF = CATcommand("ZZTP;", True, 500)
-            PRF = Replace(PRF, "ZZTP", "")
-            Loc = Val(PRF)
+            strProfile = CATcommand("ZZTP;", True, 500)
+            strProfile = Replace(strProfile, "ZZTP", "")
+            Loc = Val(strProfile)
             ' List index 0 is the blank entry added on load, so radio profile n sits at index n+1.
             ' For example, "ZZTP3" selects index 4.
             cboProfile.SelectedIndex = Loc + 1
 
-            SQL = CATcommand("ZZSO;", True, 500)
+            strSquelch = CATcommand("ZZSO;", True, 500)
             ' The whole reply is compared. A reply other than ZZSO0 or ZZSO1 leaves the squelch
             ' button as it was.
-            Select Case SQL
+            Select Case strSquelch
                 Case "ZZSO0"
                     btnSquelch.Text = "Off"
                     btnSquelch.BackColor = Color.LightGray
@@ -416,8 +416,8 @@ Public Class frmEditMemory
                     btnSquelch.BackColor = Color.LightCyan
             End Select
             ' This is read before the mode test and converted differently in each branch below.
-            SQL = CATcommand("ZZSQ;", True, 500)
-            SQL = Replace(SQL, "ZZSQ", "")
+            strSquelch = CATcommand("ZZSQ;", True, 500)
+            strSquelch = Replace(strSquelch, "ZZSQ", "")
 
             If SelectedMode = "FM" Then
                 'get offset
@@ -454,14 +454,14 @@ Public Class frmEditMemory
                         cboCTCSS.SelectedIndex = intValue
                 End Select
 
-                udSQlevel.Value = CInt(SQL)
+                udSQlevel.Value = CInt(strSquelch)
             Else
                 DisplayOffset(0)
                 cboDeviation.SelectedIndex = 0
                 cboCTCSS.SelectedIndex = 0
                 ' Outside FM the radio reports squelch as a positive magnitude, so it is negated
                 ' for the -160..0 range. For example, "ZZSQ045" becomes -45.
-                udSQlevel.Value = -CInt(SQL)
+                udSQlevel.Value = -CInt(strSquelch)
             End If
 
             Return True

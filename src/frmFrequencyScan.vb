@@ -32,10 +32,10 @@ Public Class frmFrequencyScan
             FrequencyScanHighLimit = 0
         End If
         FrequencyScanStepSize = udStepSize.Value
-        Dim di As String = ""
+        Dim ErrMsg As String = ""
         ' On failure only the message is shown; the form still closes.
-        If Not SaveXMLdata(SetupDataFile, dsSetup, di) Then
-            MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & di, MsgBoxStyle.Critical, "SETUP FILE ERROR!")
+        If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then
+            MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, MsgBoxStyle.Critical, "SETUP FILE ERROR!")
             Exit Sub
         End If
     End Sub

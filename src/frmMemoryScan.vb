@@ -273,13 +273,13 @@ Public Class frmMemoryScan
         Get
             Return (propScanActive)
         End Get
-        Set(ByVal CommError As Boolean)
+        Set(ByVal value As Boolean)
             ' -----------------------------------------------------
             ' --- Sets and Gets the Active Scan state
             ' -----------------------------------------------------
 
             ' --- Set the state
-            propScanActive = CommError
+            propScanActive = value
 
             ' --- Set the flag
             If propScanActive = True Then
@@ -358,7 +358,7 @@ Public Class frmMemoryScan
     ''' throw, so those also return -1.
     ''' </summary>
     Private Function ScanMemory(ByVal RowNr As Integer) As Integer
-        Dim ZZIF As String
+        Dim MeterCmd As String
         Dim RcvrCmd As String
         Dim CTCSScmd As String
         Dim FilterCmd As String
@@ -406,13 +406,13 @@ Public Class frmMemoryScan
             RcvrCmd = ""
             SquelchCmd = ""
             FilterCmd = ""
-            ZZIF = ""
+            MeterCmd = ""
 
             ' --- Now, setup the commands
             If Rcvr = "RX1" Then
 
                 ' --- Command to get receiver 1 S-Meter
-                ZZIF = "ZZSM0;"
+                MeterCmd = "ZZSM0;"
 
                 ' --- Set mode and frequency on receiver 1
                 RcvrNr = "A"
@@ -425,7 +425,7 @@ Public Class frmMemoryScan
             Else
 
                 ' --- Command to get receiver 2 S-Meter
-                ZZIF = "ZZSM1;"
+                MeterCmd = "ZZSM1;"
 
                 ' --- Set mode and frequency on receiver 2
                 RcvrNr = "B"
@@ -442,7 +442,7 @@ Public Class frmMemoryScan
             CATcommand(ModeCMD & FreqCMD & CTCSScmd & RcvrCmd & SquelchCmd & FilterCmd, False, 100)
 
             ' --- Get the signal level with CAT error checking enabled
-            CmdRsp = CATcommand(ZZIF, True, 500)
+            CmdRsp = CATcommand(MeterCmd, True, 500)
 
             ' --- Extract the signal level value
             SignalLevel = Val(Mid(CmdRsp, 6))

@@ -283,7 +283,7 @@ Friend Class frmTransferMemory
     Private Function ImportGroup(ByVal strGroup As String, ByRef dsSource As DataSet, ByRef dsDestination As dsSDRMemory, Optional ByRef ErrMsg As String = "") As Boolean
 
         Dim drSource() As DataRow, drDest() As DataRow
-        Dim Category As String, Lockout As Boolean, Freq As Double, Offset As Double
+        Dim Category As String, CTCSSon As Boolean, Freq As Double, Offset As Double
         Dim Desc As String, Deviation As String, Mode As String, Filter As String, ctcssfreq As String
         Dim SelectString As String, i As Integer
 
@@ -308,7 +308,7 @@ Friend Class frmTransferMemory
                 Freq = Double.Parse(drSource(i).Item("RXFreq"))
                 Mode = drSource(i).Item("DSPMode")
                 Offset = Double.Parse(drSource(i).Item("RPTROffset"))
-                Lockout = IsTrue(drSource(i).Item("CTCSSOn"))
+                CTCSSon = IsTrue(drSource(i).Item("CTCSSOn"))
                 ctcssfreq = drSource(i).Item("CTCSSFreq")
                 Deviation = drSource(i).Item("Deviation")
                 Filter = drSource(i).Item("RXFilter")
@@ -339,7 +339,7 @@ Friend Class frmTransferMemory
                     drNewMemory.Item("Squelch_Level") = 0
                     drNewMemory.Item("TX_Profile") = ""
                     drNewMemory.Item("Offset") = Offset
-                    If Lockout Then
+                    If CTCSSon Then
                         drNewMemory.Item("CTCSS") = CTCSSname(ctcssfreq)
                     Else
                         drNewMemory.Item("CTCSS") = "<none>"

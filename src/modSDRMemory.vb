@@ -136,7 +136,7 @@ Module modSDRMemory
         End Set
     End Property
 
-    Friend Property EditMemryWindowPosition() As Point
+    Friend Property EditMemoryWindowPosition() As Point
         Get
             Return StringToPoint(SetupDataParameter("EditMemryWindowPosition", "0,0"))
         End Get
