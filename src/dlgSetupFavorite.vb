@@ -116,8 +116,8 @@ Public Class dlgSetupFavorite
             Dim drFav() As DataRow = _
                 dsMemory.Tables("Favorites").Select("Button = " _
                                                     & CStr(ButtonNumber))
-            drFav(0)("Memory") = CInt(MemNr(cboMemory.SelectedIndex))
-            drFav(0)("Label") = CStr(txtLabel.Text)
+            drFav(0)("Memory") = MemNr(cboMemory.SelectedIndex)
+            drFav(0)("Label") = txtLabel.Text
             dsMemory.AcceptChanges()
             If (Not SaveMemoryData(MemoryDatabase, dsMemory, _
                                    ErrMsg)) Then

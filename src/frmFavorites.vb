@@ -186,7 +186,7 @@ Public Class frmFavorites
         Next
 
         ' get number of rows
-        intRows = CInt(modSDRMemory.NumberOfFavoritesButtons \ modSDRMemory.FavoritesButtonsPerRow)
+        intRows = modSDRMemory.NumberOfFavoritesButtons \ modSDRMemory.FavoritesButtonsPerRow
         If (modSDRMemory.NumberOfFavoritesButtons Mod modSDRMemory.FavoritesButtonsPerRow) > 0 Then intRows += 1
 
         ' create buttons
@@ -210,8 +210,8 @@ Public Class frmFavorites
             End If
 
             ' compute button row/col
-            tempButtonRow = CInt(i \ modSDRMemory.FavoritesButtonsPerRow)
-            tempButtonCol = CInt(i Mod modSDRMemory.FavoritesButtonsPerRow)
+            tempButtonRow = i \ modSDRMemory.FavoritesButtonsPerRow
+            tempButtonCol = i Mod modSDRMemory.FavoritesButtonsPerRow
             ' The grid step matches the 50 x 22 template size. For example, with 3 buttons per
             ' row, i = 7 gives row 2, column 1, so X = 52 and Y = 46.
             tempButtonX = (tempButtonCol * 50) + 2

@@ -128,7 +128,7 @@ Public Class frmFrequencyScan
                 TimeDelay(udScanDelay.Value, True)
             End While
             ' update frequency
-            f = f + CType(udStepSize.Value / 1000, Double)
+            f = f + udStepSize.Value / 1000
         End If
         tmrScan.Enabled = True
     End Sub
@@ -153,7 +153,7 @@ Public Class frmFrequencyScan
     Private ReadOnly Property LimitsOK() As Boolean
         Get
             Return (Val(txtLowLimit.Text) > 0 And Val(txtHighLimit.Text) > 0 And _
-                  CDbl(FrequencyScanStepSize) > 0 And Val(txtLowLimit.Text) < Val(txtHighLimit.Text))
+                  FrequencyScanStepSize > 0 And Val(txtLowLimit.Text) < Val(txtHighLimit.Text))
         End Get
     End Property
 

@@ -84,7 +84,7 @@ Public Class frmMemoryScan
         IsFormLoad = False
 
         ' --- Start the timer
-        tmrScan.Interval = CDec(1000) * MemoryScanSpeed
+        tmrScan.Interval = 1000 * MemoryScanSpeed
         ' The speed is in seconds. For example, 0.5 gives 500 ms, and the control's range of 0.1
         ' to 10.0 gives 100 to 10000 ms.
         tmrScan.Enabled = True
@@ -242,7 +242,7 @@ Public Class frmMemoryScan
         ' -------------------------------------------------
 
         ' --- Set the scan rate
-        tmrScan.Interval = CDec(1000) * udScanSpeed.Value
+        tmrScan.Interval = 1000 * udScanSpeed.Value
 
     End Sub
 

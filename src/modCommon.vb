@@ -692,7 +692,7 @@ Module modCommon
         ErrMsg &= vbCrLf & StrDup(LineLength, "-") &
             vbCrLf & "Source:  " & ex.Source &
             vbCrLf & "Method:  " & ex.TargetSite.ToString() &
-            vbCrLf & "Type:  " & ex.[GetType]().ToString() &
+            vbCrLf & "Type:  " & ex.GetType().ToString() &
             vbCrLf & vbCrLf & "Message:  " & ex.Message &
             vbCrLf & vbCrLf & "StackTrace" & vbCrLf & "----------" & vbCrLf & ex.StackTrace &
             vbCrLf & vbCrLf & StrDup(LineLength, "=") & vbCrLf & vbCrLf & vbCrLf

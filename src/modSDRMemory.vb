@@ -1073,7 +1073,7 @@ Module modSDRMemory
         End Select
     End Function
 
-    Friend Function IsValidSerNr(ByVal strSerNr As String) As Object
+    Friend Function IsValidSerNr(ByVal strSerNr As String) As Boolean
         ' Accepts four digits, a hyphen and four digits, e.g. "1234-5678".
         Return strSerNr Like "####-####"
     End Function
@@ -1154,7 +1154,7 @@ Module modSDRMemory
 
             'Create the CTCSS list
             drs = ds.Tables("CTCSS").Select
-            intLen = CType(drs.Length, Integer)
+            intLen = drs.Length
             ReDim CTCSSlist(intLen - 1)
             For i As Integer = 0 To intLen - 1
                 CTCSSlist(i).Tone = drs(i).Item("Tone")
@@ -1163,7 +1163,7 @@ Module modSDRMemory
 
             'Create the Modes list
             drs = ds.Tables("Modes").Select
-            intLen = CType(drs.Length, Integer)
+            intLen = drs.Length
             ' Row order of the Modes table becomes the ModeList order, which ModeNr returns as the
             ' mode number.
             ReDim ModeList(intLen - 1)
@@ -1176,7 +1176,7 @@ Module modSDRMemory
 
             'Create the Deviation list
             drs = ds.Tables("Deviation").Select
-            intLen = CType(drs.Length, Integer)
+            intLen = drs.Length
             ReDim DeviationList(intLen - 1)
             For i As Integer = 0 To intLen - 1
                 DeviationList(i).Deviation = drs(i).Item("Deviation")
@@ -1185,7 +1185,7 @@ Module modSDRMemory
 
             'Create the Offset list
             drs = ds.Tables("Offsets").Select
-            intLen = CType(drs.Length, Integer)
+            intLen = drs.Length
             ReDim OffsetList(intLen - 1)
             For i As Integer = 0 To intLen - 1
                 OffsetList(i).Offset = drs(i).Item("Offset")
