@@ -239,15 +239,7 @@ Public Class frmEditMemory
         End Set
     End Property
 
-    Dim _propSelectedMode As String = ""
-    Private Property propSelectedMode() As String
-        Get
-            Return _propSelectedMode
-        End Get
-        Set(ByVal value As String)
-            _propSelectedMode = value
-        End Set
-    End Property
+    Private Property propSelectedMode() As String = ""
     ''' <summary>
     ''' Changing the mode also moves the squelch range: 0 to 100 for FM, -160 to 0 otherwise.
     ''' NumericUpDown pulls its Value into a new range, so the mode must be set before a stored or

@@ -76,7 +76,6 @@ Public Class frmFavorites
 
     Private Sub btnFavoritesMouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         Dim intMemoryNumber As Integer
-        Dim rseMemoryInfo As strucMemory
         Dim MemoryError As String = ""
 
         Select Case e.Button
@@ -85,8 +84,7 @@ Public Class frmFavorites
                 intMemoryNumber = CInt(Val(sender.name))
 
                 ' recall the memory
-                rseMemoryInfo = MemInfo(intMemoryNumber)
-                SelectMemory(rseMemoryInfo, MemoryError)
+                SelectMemory(MemInfo(intMemoryNumber), MemoryError)
 
             Case Windows.Forms.MouseButtons.Right
                 ' show setup favorite dialog
@@ -172,7 +170,7 @@ Public Class frmFavorites
         Dim tempButtons() As Button
         Dim tempButtonRow As Integer
         Dim rowPassed() As DataRow
-        Dim intRows, tempButtonCol, tempButtonX, tempButtonY, tempButtonIndex As Integer
+        Dim intRows, tempButtonCol, tempButtonX, tempButtonY As Integer
         Dim ErrMsg As String = ""
 
         ' make sure favorites and buttons per row setting is valid

@@ -1,6 +1,5 @@
 Public Class frmMemoryScan
     Dim propScanActive As Boolean = False
-    Private ScanRow As Boolean
     Private drScan() As DataRow
     ''' <summary>
     ''' Index into drScan. Each tick advances it before scanning, so with 3 rows it runs 1, 2, 0,

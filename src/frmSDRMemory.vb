@@ -369,7 +369,6 @@ Public Class frmSDRMemory
                 Else
                     Dim dv As DataRowView = CType(bsMemory.Item(e.RowIndex), DataRowView)
                     frmEditMemory.EditRec = CInt(dv.Item("Index"))       'Edit A Memory
-                    dv = Nothing
                 End If
 
                 'Call Form
@@ -675,7 +674,6 @@ Public Class frmSDRMemory
             While Not (comCAT.IsOpen)
 
                 'Get Info from Database and Open Serial Port
-                selectedRows = Nothing
                 selectedRows = dsMemory.Tables("COMport").Select()
                 Dim strPortName As String = CStr(selectedRows(0).Item("PortName"))
                 Dim strBaudRate As String = CStr(selectedRows(0).Item("BaudRate"))

@@ -322,10 +322,7 @@ Friend Class frmTransferMemory
                 '--- If not found, then add it
                 If (drDest.Length = 0) Then
 
-                    Dim drMemories() As DataRow, drNewMemory As DataRow
-
-                    '--- Get the existing memory records
-                    drMemories = dsDestination.Tables("Memory").Select()
+                    Dim drNewMemory As DataRow
 
                     '--- Add the new memory record
                     drNewMemory = dsDestination.Tables("Memory").NewRow
@@ -534,10 +531,7 @@ Friend Class frmTransferMemory
                 '--- If not found, then add it
                 If (drDest.Length = 0) Then
 
-                    Dim drData() As DataRow, drNew As DataRow
-
-                    '--- Get the existing memory records
-                    drData = dsDestination.Tables("Memory").Select()
+                    Dim drNew As DataRow
 
                     '--- Add the new memory record
                     drNew = dsDestination.Tables("Memory").NewRow

@@ -240,7 +240,6 @@ Module modCommon
     End Function
     Public Function GetActiveWindowTitleText() As String
         Dim hwnd As Integer
-        Dim CharCount As Integer
         Dim StrLen As Integer
         Dim Buffer As String
 
@@ -251,7 +250,7 @@ Module modCommon
 
         Buffer = Space(StrLen)
 
-        CharCount = GetWindowText(hwnd, Buffer, StrLen)
+        GetWindowText(hwnd, Buffer, StrLen)
 
         Buffer = Left(Buffer, StrLen - 1)
         GetActiveWindowTitleText = Buffer

@@ -150,11 +150,8 @@ Module modData
                                     Optional ByVal strDefault As String = Nothing, _
                                     Optional ByRef ErrMsg As String = "") As Boolean
         Dim dr() As DataRow
-        Dim strFilter As String
 
         Try
-
-            strFilter = strIndexColumn & " = '" & Replace(strIndexValue, "'", "''") & "'"
 
             ' Single quotes are doubled so the key stays one literal: ab'c becomes 'ab''c'. The
             ' column name goes in bare, so it must be valid unquoted in a filter expression.
