@@ -24,7 +24,7 @@ Public Class frmFavorites
             Me.TopMost = FavoritesWindowAlwaysOnTop
 
         Catch ex As Exception
-            MsgBox("Error loading favorites!" & vbCrLf & vbCrLf & ex.Message, 48, "FAVORITES ERROR!")
+            MsgBox("Error loading favorites!" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "FAVORITES ERROR!")
             Me.Close()
         End Try
     End Sub
@@ -36,7 +36,7 @@ Public Class frmFavorites
         FavoritesWindowPosition = Me.Location
 
         ' save setup data
-        If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, 16, "SETUP FILE ERROR!")
+        If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, MsgBoxStyle.Critical, "SETUP FILE ERROR!")
     End Sub
 
     Friend Sub frmFavorites_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -70,7 +70,7 @@ Public Class frmFavorites
             FavoritesWindowPosition = Me.Location
 
             ' save setup data
-            If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, 16, "SETUP FILE ERROR!")
+            If Not SaveXMLdata(SetupDataFile, dsSetup, ErrMsg) Then MsgBox("Error saving setup data!" & vbCrLf & vbCrLf & ErrMsg, MsgBoxStyle.Critical, "SETUP FILE ERROR!")
         End If
     End Sub
 
@@ -104,7 +104,7 @@ Public Class frmFavorites
 
                     Case Windows.Forms.DialogResult.Abort
                         ' rudimentary error handling ;)
-                        MsgBox("Error saving favorites data!" & vbCrLf & vbCrLf & dlgSetupFavorite.ErrorMessage, 48, "FAVORITES ERROR!")
+                        MsgBox("Error saving favorites data!" & vbCrLf & vbCrLf & dlgSetupFavorite.ErrorMessage, MsgBoxStyle.Exclamation, "FAVORITES ERROR!")
 
                 End Select
 
@@ -212,8 +212,8 @@ Public Class frmFavorites
             tempButtonCol = i Mod modSDRMemory.FavoritesButtonsPerRow
             ' The grid step matches the 50 x 22 template size. For example, with 3 buttons per
             ' row, i = 7 gives row 2, column 1, so X = 52 and Y = 46.
-            tempButtonX = (tempButtonCol * 50) + 2
-            tempButtonY = (tempButtonRow * 22) + 2
+            tempButtonX = (tempButtonCol * BUTTON_WIDTH) + 2
+            tempButtonY = (tempButtonRow * BUTTON_HEIGHT) + 2
 
             ' dimension button area
             tempButtons(i) = New Button
