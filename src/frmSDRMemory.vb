@@ -854,7 +854,7 @@ Public Class frmSDRMemory
             If tstxtRadio IsNot Nothing Then tstxtRadio.Dispose()
             tsCategories.Items.Clear()
 
-            'Build rdTextBox
+            'Build Radio TextBox
             tstxtRadio = New ToolStripTextBox
             tstxtRadio.Name = "tstxtRadio"
             tstxtRadio.DisplayStyle = ToolStripItemDisplayStyle.ImageAndText
@@ -918,7 +918,7 @@ Public Class frmSDRMemory
 
 #End Region
 
-#Region "Private Subrotines"
+#Region "Private Subroutines"
 
     ''' <summary>
     ''' The value must be a valid index into CategoryList. Only the matching button is highlighted.
