@@ -130,16 +130,19 @@ Public Class dlgSetup
 
     Private Sub btnOkay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOkay.Click
         ' save com port information and other setup data
-        dsMemory.Tables("COMport").Clear()
-        Dim dr As DataRow = dsMemory.Tables("COMport").NewRow()
-        dr.Item("PortName") = cboCOMport.Text
-        ' Val gives 0 for text that isn't numeric.
-        dr.Item("BaudRate") = Val(cboBaudRate.Text)
-        dr.Item("Parity") = cboParity.Text
-        dr.Item("DataBits") = cboDataBits.Text
-        dr.Item("StopBits") = cboStopBits.Text
-        dsMemory.Tables("COMport").Rows.Add(dr)
-        dsMemory.WriteXml(MemoryDatabase, XmlWriteMode.WriteSchema)
+        ' Before a radio is chosen at start there is no memory file to hold the port yet.
+        If dsMemory IsNot Nothing Then
+            dsMemory.Tables("COMport").Clear()
+            Dim dr As DataRow = dsMemory.Tables("COMport").NewRow()
+            dr.Item("PortName") = cboCOMport.Text
+            ' Val gives 0 for text that isn't numeric.
+            dr.Item("BaudRate") = Val(cboBaudRate.Text)
+            dr.Item("Parity") = cboParity.Text
+            dr.Item("DataBits") = cboDataBits.Text
+            dr.Item("StopBits") = cboStopBits.Text
+            dsMemory.Tables("COMport").Rows.Add(dr)
+            dsMemory.WriteXml(MemoryDatabase, XmlWriteMode.WriteSchema)
+        End If
 
         MinimizeOnSelect = chkMinimizeOnSelect.Checked
         MinimizeOnStartup = chkMinimizeOnStartup.Checked

@@ -464,23 +464,26 @@ Public Class frmEditMemory
     End Function
 
     Private Function SaveMemory(ByVal RecNr As Integer, Optional ByRef ErrMsg As String = "") As Boolean
+        Dim rows() As DataRow = Nothing
         Try
             ' A category is required, and "<not selected>" counts as none.
             If cboCategory.Text = "<not selected>" Or cboCategory.Text = "" Then Throw New ApplicationException("You must select a category before you can save a memory channel.")
             If txtRXfreq.Text = "" Then Throw New ApplicationException("You must enter a receive frequency before you can save a memory channel.")
 
-            Dim rows() As DataRow
             If EditRec < 0 Then     'ADD new record
                 ReDim rows(0)
                 rows(0) = dsMemory.Tables("Memory").NewRow
             Else                    'EDIT existing
                 'get the record to be updated
                 rows = dsMemory.Tables("Memory").Select("Index=" & EditRec)
+                ' The fields change as one edit, which the Catch undoes if any of them fails.
+                rows(0).BeginEdit()
             End If
 
             rows(0)("Category") = cboCategory.Text
             rows(0)("Description") = txtDescription.Text
-            ' A non-numeric frequency throws here, and the message is returned through ErrMsg.
+            ' A non-numeric frequency throws here, and the message is returned through ErrMsg. An
+            ' edited row keeps its old values.
             rows(0)("RX_Frequency") = Double.Parse(txtRXfreq.Text)
             rows(0)("VFO") = cboVFO.Text
             rows(0)("Mode") = SelectedMode
@@ -528,6 +531,7 @@ Public Class frmEditMemory
             'return success
             Return True
         Catch ex As Exception
+            If EditRec >= 0 AndAlso rows IsNot Nothing AndAlso rows.Length > 0 Then rows(0).CancelEdit()
             ErrMsg = "Error saving memory channel!" & vbCrLf & vbCrLf & ex.Message
             Return False
         End Try

@@ -50,6 +50,7 @@ Public Class frmFrequencyScan
         tbThreshold.Value = FrequencyScanThreshold
         udScanDelay.Value = FrequencyScanDelay
         udScanSpeed.Value = FrequencyScanSpeed
+        udStepSize.Value = FrequencyScanStepSize
         btnRcvr.Enabled = HasRX2
         Rcvr = FrequencyScanReceiver  ' initializes control fonts, color, frequency display
         ' Seconds to milliseconds, so 0.5 gives a 500 ms interval.
@@ -130,7 +131,8 @@ Public Class frmFrequencyScan
             ' update frequency
             f = f + udStepSize.Value / 1000
         End If
-        tmrScan.Enabled = True
+        ' A window closed during the hold keeps its timer off.
+        tmrScan.Enabled = Not IsDisposed
     End Sub
 
     Private Sub txtLimit_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLowLimit.KeyPress, txtHighLimit.KeyPress

@@ -6,7 +6,10 @@ Public Class frmMemoryScan
     ''' and with 1 row it stays 0.
     ''' </summary>
     Private MemoryNr As Integer = 0
-    Private IsFormLoad As Boolean
+    ''' <summary>
+    ''' True until Load ends, so the designer's values do not overwrite the saved settings.
+    ''' </summary>
+    Private IsFormLoad As Boolean = True
 
     Private Sub frmMemoryScan_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim ErrMsg As String
@@ -213,8 +216,8 @@ Public Class frmMemoryScan
 
         End If
 
-        ' --- Enable the timer
-        tmrScan.Enabled = True
+        ' --- Enable the timer, unless the window was closed during the tick
+        tmrScan.Enabled = Not IsDisposed
 
     End Sub
 

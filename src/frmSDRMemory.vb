@@ -372,10 +372,14 @@ Public Class frmSDRMemory
                 End If
 
                 'Call Form
-                frmEditMemory.ShowDialog()
-                ' The strip is rebuilt after editing because the edit may have added or removed a
-                ' category.
-                SetupCategoryToolStrip()
+                ' Mono's grid reads the clicked cell again after this event, so the form is shown
+                ' once the click is done: a delete there may remove that row.
+                BeginInvoke(New MethodInvoker(Sub()
+                                                  frmEditMemory.ShowDialog()
+                                                  ' The strip is rebuilt after editing because the
+                                                  ' edit may have added or removed a category.
+                                                  SetupCategoryToolStrip()
+                                              End Sub))
 
         End Select
 

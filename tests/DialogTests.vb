@@ -90,6 +90,11 @@ Public Class DialogTests
                                               End Sub)
         Assert.Equal(DialogResult.Cancel, Forms.frmSelectRadio.DialogResult)
         Assert.Equal("F5K_1234-5678", RadioID)
+
+        ' the start loop's Setup before any radio is chosen: OK leads back to the list
+        dsMemory = Nothing
+        ShowDialogAndDo(Forms.dlgSetup, Sub() Forms.dlgSetup.btnOkay.PerformClick())
+        Assert.Equal(DialogResult.OK, Forms.dlgSetup.DialogResult)
     End Sub
 
     <Fact>

@@ -139,16 +139,37 @@ Public Class WindowTests
         ' the shift button flips the stored offset
         Assert.Equal(0.6, dsMemory.Tables("Memory").Rows(0)("Offset"))
 
+        ' a failed save, then Cancel, leaves the memory as it was
         Dim Caption As New Text.StringBuilder
         Forms.frmEditMemory.EditRec = Index
         ShowDialogAndDo(Forms.frmEditMemory, Sub()
-                                                 AnswerMessageBox(DialogResult.Yes, Caption)
-                                                 Forms.frmEditMemory.btnDelete.PerformClick()
+                                                 Forms.frmEditMemory.txtDescription.Text = "APRS typo"
+                                                 Forms.frmEditMemory.txtRXfreq.Text = "144.8OO"
+                                                 AnswerMessageBox(DialogResult.OK, Caption)
+                                                 Forms.frmEditMemory.btnSave.PerformClick()
+                                                 Forms.frmEditMemory.btnCancel.PerformClick()
                                              End Sub)
+        Assert.Equal("MEMORY SAVE ERROR!", Caption.ToString)
+        Assert.Equal("new", dsMemory.Tables("Memory").Rows(0)("Description"))
+
+        ' delete from a right click on the grid's last row; the grid goes on with the other row
+        AddMemory("HF", "40m", 7.1)
+        Dim Main As frmSDRMemory = MainWindow()
+        Assert.NotEqual(IntPtr.Zero, Main.Handle)       ' the handle the shown window has
+        Dim Grid As DataGridView = Main.gridMemories
+        Dim Cell As Rectangle = Grid.GetCellDisplayRectangle(1, 1, False)
+        Caption.Clear()
+        Later(700, Sub()
+                       AnswerMessageBox(DialogResult.Yes, Caption)
+                       Forms.frmEditMemory.btnDelete.PerformClick()
+                   End Sub)
+        CallPrivate(Grid, "OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, Cell.X + 5, Cell.Y + 5, 0))
+        Pump(1500)
         Assert.Equal("CONFIRM DELETE", Caption.ToString)
+        Assert.Equal(1, Grid.Rows.Count)
         Dim ds As dsSDRMemory = Nothing
         Assert.True(LoadMemoryData(MemoryDatabase, ds))
-        Assert.Equal(0, ds.Tables("Memory").Rows.Count)
+        Assert.Equal("40m", ds.Tables("Memory").Rows(0)("Description"))
         Assert.Equal(-1, ds.Tables("Favorites").Select("Button = 0")(0)("Memory"))
     End Sub
 
@@ -204,6 +225,7 @@ Public Class WindowTests
         MemoryScanReceiver = "RX1"
         Dim Scan As frmMemoryScan = Forms.frmMemoryScan
         Scan.Show()
+        Assert.Equal(0.1D, Scan.udScanDelay.Value)
         Dim From As Integer = Radio.Log.Length
         Scan.btnStartStop.PerformClick()
         Pump(1500)
@@ -225,6 +247,16 @@ Public Class WindowTests
         Pump(4000)
         Assert.Equal("00146520000", Held)
         Assert.DoesNotContain("<- ZZSM0;", Radio.Log.Substring(Stopped))
+        ClosingWhileHeldLeavesTheTimerOff(Scan, Scan.tbThreshold, Scan.btnStartStop, Scan.tmrScan)
+    End Sub
+
+    Private Sub ClosingWhileHeldLeavesTheTimerOff(ByVal Scan As Form, ByVal Threshold As TrackBar, ByVal StartStop As Button, ByVal ScanTimer As Timer)
+        Threshold.Value = 0
+        StartStop.PerformClick()
+        Later(1500, Sub() Scan.Close())
+        Pump(2500)
+        Assert.True(Scan.IsDisposed)
+        Assert.False(ScanTimer.Enabled)
     End Sub
 
     <Fact>
@@ -236,6 +268,7 @@ Public Class WindowTests
         FrequencyScanReceiver = "RX1"
         Dim Scan As frmFrequencyScan = Forms.frmFrequencyScan
         Scan.Show()
+        Assert.Equal(1D, Scan.udStepSize.Value)
         Scan.txtLowLimit.Text = "14.21"
         Scan.txtHighLimit.Text = "14.19"
         Pump(500)
@@ -263,6 +296,7 @@ Public Class WindowTests
         Assert.Contains("<- ZZFA00014190000;", Radio.Log.Substring(From))
         ' Stop ends the hold on the signal
         Assert.DoesNotContain("<- ZZSM0;", Radio.Log.Substring(Stopped))
+        ClosingWhileHeldLeavesTheTimerOff(Scan, Scan.tbThreshold, Scan.btnStartStop, Scan.tmrScan)
     End Sub
 
     <Fact>
