@@ -182,13 +182,7 @@ Public Class DialogTests
         Dim Transfer As frmTransferMemory = Forms.frmTransferMemory
         Dim Groups As New List(Of String)
         ShowDialogAndDo(Transfer, Sub()
-                                      Transfer.txtSource.Text = SourceFile
-                                      CallPrivate(Transfer, "txtSource_KeyPress", Transfer.txtSource, New KeyPressEventArgs(ChrW(13)))
-                                      For Each Item As Object In Transfer.lstSelect.Items
-                                          Groups.Add(CStr(Item))
-                                      Next
-                                      Transfer.txtDestination.Text = MemoryDatabase
-                                      CallPrivate(Transfer, "txtDestination_KeyPress", Transfer.txtDestination, New KeyPressEventArgs(ChrW(13)))
+                                      OpenSourceAndDestination(Transfer, SourceFile, Groups)
                                       For Import As Integer = 1 To 2
                                           Transfer.lstSelect.SetSelected(1, True)
                                           Pump(500)
@@ -252,16 +246,21 @@ Public Class DialogTests
         Assert.Equal(2, HF(0)("Index"))
     End Sub
 
+    ''' <summary>Types the source file and then the radio's memory file, each with Enter; Listed gets what the source offers.</summary>
+    Private Sub OpenSourceAndDestination(ByVal Transfer As frmTransferMemory, ByVal SourceFile As String, ByVal Listed As List(Of String))
+        Transfer.txtSource.Text = SourceFile
+        CallPrivate(Transfer, "txtSource_KeyPress", Transfer.txtSource, New KeyPressEventArgs(ChrW(13)))
+        For Each Item As Object In Transfer.lstSelect.Items
+            Listed.Add(CStr(Item))
+        Next
+        Transfer.txtDestination.Text = MemoryDatabase
+        CallPrivate(Transfer, "txtDestination_KeyPress", Transfer.txtDestination, New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
     Private Sub TransferCategories(ByVal Transfer As frmTransferMemory, ByVal SourceFile As String, ByVal Categories As List(Of String))
         ShowDialogAndDo(Transfer, Sub()
                                       Transfer.btnTransfer.PerformClick()
-                                      Transfer.txtSource.Text = SourceFile
-                                      CallPrivate(Transfer, "txtSource_KeyPress", Transfer.txtSource, New KeyPressEventArgs(ChrW(13)))
-                                      For Each Item As Object In Transfer.lstSelect.Items
-                                          Categories.Add(CStr(Item))
-                                      Next
-                                      Transfer.txtDestination.Text = MemoryDatabase
-                                      CallPrivate(Transfer, "txtDestination_KeyPress", Transfer.txtDestination, New KeyPressEventArgs(ChrW(13)))
+                                      OpenSourceAndDestination(Transfer, SourceFile, Categories)
                                       Transfer.lstSelect.SetSelected(0, True)
                                       Pump(500)
                                       Transfer.btnTransferMemories.PerformClick()
